@@ -269,7 +269,7 @@ Partial Public Class FormMain
         Call GetPrivateProfileString(ApName, KeyName, Defaults, Work, Len(Work), Filename)
         ' Everything from the first NUL onward is dropped, which removes the unused part of the
         ' buffer.
-        GetIni = Strings.Left(Work, InStr(Work, Chr$(0)) - 1)
+        GetIni = Strings.Left(Work, InStr(Work, Chr(0)) - 1)
     End Function
     ''' <summary>
     ''' WritePrivateProfileString creates the file or the section if it does not exist yet.

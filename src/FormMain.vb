@@ -1,5 +1,4 @@
 Imports System
-Imports System.ComponentModel.IContainer
 Imports System.IO.Directory
 Imports System.IO.File
 Imports System.Diagnostics.Process
