@@ -141,6 +141,12 @@ Partial Public Class FormMain
                 myStreamWrite.Close()
             End If
 
+            bDataExists = My.Computer.FileSystem.FileExists(IniFileName)
+            If Not bDataExists Then
+                myStreamWrite = New System.IO.StreamWriter(IniFileName, False, System.Text.Encoding.Default)
+                myStreamWrite.Close()
+            End If
+
         Catch ex As System.Exception
             System.Windows.Forms.MessageBox.Show(ex.Message, "FolderDaemonフォルダー作成", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Stop)
             End
@@ -780,6 +786,7 @@ Partial Public Class FormMain
             ' the application exits.
             Call WritePattern()                    ' パターンファイルの書込み
             Call WriteIniFile()                    ' Iniファイルの書込み
+            bColseFlag = True
             System.Windows.Forms.Application.Exit()   ' パターン実行終了
         End If
     End Sub

@@ -13,7 +13,7 @@ Public Module ProfileApi
     ''' </summary>
     Public Function GetPrivateProfileString(ByVal lpAppName As String, ByVal lpKeyName As String, ByVal lpDefault As String, ByRef lpReturnedString As String, ByVal nSize As Integer, ByVal lpFileName As String) As Integer
         Dim value As String = lpDefault
-        If File.Exists(lpFileName) Then
+        If My.Computer.FileSystem.FileExists(lpFileName) Then
             Dim lines() As String = File.ReadAllLines(lpFileName, Encoding.Default)
             Dim keyLine As Integer = FindKey(lines, lpAppName, lpKeyName, Nothing)
             If keyLine >= 0 Then value = lines(keyLine).Substring(lines(keyLine).IndexOf("="c) + 1)
@@ -29,7 +29,7 @@ Public Module ProfileApi
     ''' </summary>
     Public Function WritePrivateProfileString(ByVal lpAppName As String, ByVal lpKeyName As String, ByVal lpString As String, ByVal lpFileName As String) As Integer
         Dim lines As New List(Of String)
-        If File.Exists(lpFileName) Then lines.AddRange(File.ReadAllLines(lpFileName, Encoding.Default))
+        If My.Computer.FileSystem.FileExists(lpFileName) Then lines.AddRange(File.ReadAllLines(lpFileName, Encoding.Default))
         Dim sectionEnd As Integer
         Dim keyLine As Integer = FindKey(lines.ToArray(), lpAppName, lpKeyName, sectionEnd)
         Dim newLine As String = lpKeyName & "=" & lpString
