@@ -125,6 +125,7 @@ Public Class FTPSetupDialog
                         Else
                             FTP_Info(i).UserName = FTP_User
                             FTP_Info(i).PassWord = FTP_PW
+                            FTP_Info(i).WordCount = FTP_PW.Length
                             FTP_Info(i).CryptedPW = EncryptString(FTP_Info(i).PassWord, myPassWord)
                             Return
                         End If

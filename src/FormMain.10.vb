@@ -61,7 +61,7 @@ Partial Public Class FormMain
             ' Each failure appends one line to ErrorLogFileName in the system default code page
             ' and adds its own lines to LogText.
             Dim Tep As TextWriter = My.Computer.FileSystem.OpenTextFileWriter(ErrorLogFileName, True, System.Text.Encoding.Default)
-            Dim stre As String = CurrNowTime & " " & PatternData(SelNo).PatternName & " バックアップ先のホストがありません。"
+            Dim stre As String = CurrNowTime & " " & PatternData(PatNo).PatternName & " バックアップ先のホストがありません。"
             Tep.WriteLine(stre)
             Tep.Close()
 
@@ -97,7 +97,7 @@ Partial Public Class FormMain
         '処理を終了する。
         If NetFolderCount = 0 Then
             Dim Tep As TextWriter = My.Computer.FileSystem.OpenTextFileWriter(ErrorLogFileName, True, System.Text.Encoding.Default)
-            Dim stre As String = CurrNowTime & " " & PatternData(SelNo).PatternName & " バックアップ元のフォルダがありません。"
+            Dim stre As String = CurrNowTime & " " & PatternData(PatNo).PatternName & " バックアップ元のフォルダがありません。"
             Tep.WriteLine(stre)
             Tep.Close()
 
@@ -122,7 +122,7 @@ Partial Public Class FormMain
         '処理を終了する。
         If Not My.Computer.FileSystem.DirectoryExists(GetBefore(TargetFolder, "\")) Then
             Dim Tep As TextWriter = My.Computer.FileSystem.OpenTextFileWriter(ErrorLogFileName, True, System.Text.Encoding.Default)
-            Dim stre As String = CurrNowTime & " " & PatternData(SelNo).PatternName & " バックアップ先のドライブがありません。"
+            Dim stre As String = CurrNowTime & " " & PatternData(PatNo).PatternName & " バックアップ先のドライブがありません。"
             Tep.WriteLine(stre)
             Tep.Close()
 
@@ -154,7 +154,7 @@ Partial Public Class FormMain
 
                 Catch ex As Exception
                     Dim Tep As TextWriter = My.Computer.FileSystem.OpenTextFileWriter(ErrorLogFileName, True, System.Text.Encoding.Default)
-                    Dim stre As String = CurrNowTime & " " & PatternData(SelNo).PatternName & " バックアップ先のフォルダが作れません。"
+                    Dim stre As String = CurrNowTime & " " & PatternData(PatNo).PatternName & " バックアップ先のフォルダが作れません。"
                     Tep.WriteLine(stre)
                     Tep.Close()
 
@@ -205,7 +205,7 @@ Partial Public Class FormMain
                     'バックアップファイルのフォルダが存在しない場合は作成する
                     If Not IsUnderFolder(PatternData(PatNo).TargetFolder, Dest) Then
                         Dim Tep As TextWriter = My.Computer.FileSystem.OpenTextFileWriter(ErrorLogFileName, True, System.Text.Encoding.Default)
-                        Dim stre As String = CurrNowTime & " " & PatternData(SelNo).PatternName & " 複写　" & Src & "  コピーが作れません。"
+                        Dim stre As String = CurrNowTime & " " & PatternData(PatNo).PatternName & " 複写　" & Src & "  コピーが作れません。"
                         Tep.WriteLine(stre)
                         Tep.Close()
 
@@ -250,7 +250,7 @@ Partial Public Class FormMain
                                 Counts += 1 : UpDateNo += 1
                             Catch
                                 Dim Tep As TextWriter = My.Computer.FileSystem.OpenTextFileWriter(ErrorLogFileName, True, System.Text.Encoding.Default)
-                                Dim stre As String = CurrNowTime & " " & PatternData(SelNo).PatternName & " 更新　" & Src & "  コピーが作れません。"
+                                Dim stre As String = CurrNowTime & " " & PatternData(PatNo).PatternName & " 更新　" & Src & "  コピーが作れません。"
                                 Tep.WriteLine(stre)
                                 Tep.Close()
 
@@ -297,7 +297,7 @@ Partial Public Class FormMain
                             Counts += 1 : CopyNo += 1
                         Catch
                             Dim Tep As TextWriter = My.Computer.FileSystem.OpenTextFileWriter(ErrorLogFileName, True, System.Text.Encoding.Default)
-                            Dim stre As String = CurrNowTime & " " & PatternData(SelNo).PatternName & " 複写　" & Src & "  コピーが作れません。"
+                            Dim stre As String = CurrNowTime & " " & PatternData(PatNo).PatternName & " 複写　" & Src & "  コピーが作れません。"
                             Tep.WriteLine(stre)
                             Tep.Close()
 

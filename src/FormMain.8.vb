@@ -36,11 +36,11 @@ Partial Public Class FormMain
                 ' default encoding, so saved jobs take the new order.
                 f = My.Computer.FileSystem.OpenTextFileWriter(PatternFileName, False, System.Text.Encoding.Default)
                 For j As Integer = 0 To BackupNo - 1
-                    ' Each job is one comma-separated line. The last two fields are written with a
+                    ' Each job is one comma-separated line. The last three fields are written with a
                     ' space after the comma.
                     f.WriteLine(PatternData(j).PatternName & "," & PatternData(j).Type & "," & PatternData(j).SourceFolder & "," & PatternData(j).TargetFolder _
                      & "," & PatternData(j).DayOfWeek.ToString & "," & PatternData(j).Hour.ToString & "," & PatternData(j).Minute.ToString & "," & PatternData(j).DoneFlag.ToString _
-                     & ", " & PatternData(j).RootAddress & ", " & PatternData(j).UserName)
+                     & ", " & PatternData(j).RootAddress & ", " & PatternData(j).UserName & ", " & PatternData(j).LogOutut.ToString)
                 Next
             Catch ex As Exception
                 MessageBox.Show(ex.Message, "パターンファイル書込み", MessageBoxButtons.OK, MessageBoxIcon.Error)

@@ -164,3 +164,29 @@ Public Module Harness
     End Function
 
 End Module
+
+''' <summary>Helpers that act on the main form as a user does.</summary>
+Public Module Clicks
+
+    ''' <summary>Clicks row `row` of the pattern list.</summary>
+    Public Sub ClickRow(ByVal f As FormMain, ByVal row As Integer)
+        Dim onClick As Reflection.MethodInfo = GetType(Control).GetMethod("OnMouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        onClick.Invoke(f.PictureBox1, New Object() {New MouseEventArgs(MouseButtons.Left, 1, 10, 5 + row * LineHeight, 0)})
+    End Sub
+
+    ''' <summary>Writes pattern.txt (and the ini when given) in a new working folder, then starts.</summary>
+    Public Function StartWith(ByVal patterns As String, Optional ByVal ini As String = Nothing) As FormMain
+        NewWorkFolder()
+        Directory.CreateDirectory(DataFile(""))
+        File.WriteAllText(DataFile("pattern.txt"), patterns)
+        File.WriteAllText(DataFile("AutoBackup.txt"), "")
+        If ini IsNot Nothing Then File.WriteAllText(DataFile("FolderDaemon.ini"), ini)
+        Answer()
+        Return StartProgram()
+    End Function
+
+    Public Function PatternLines() As String()
+        Return File.ReadAllLines(DataFile("pattern.txt"))
+    End Function
+
+End Module
