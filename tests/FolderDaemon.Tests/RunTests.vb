@@ -54,7 +54,7 @@ Public Class RunTests
                  f.ExecButton.PerformClick()
                  Pump(100)
                  Dim all() As String = File.ReadAllLines(DataFile("FolderDaemonLog.txt"))
-                 Assert.Equal(log.Length * 2 - 3, all.Length)
+                 Assert.Equal(log.Length + 8, all.Length)
                  Assert.Contains(all, Function(l) l = src & "の更新はありません。")
 
                  ' a missing source ends in the error log after the retry's message
