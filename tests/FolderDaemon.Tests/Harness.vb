@@ -37,7 +37,7 @@ Public Module Harness
                          done.Set()
                      End Try
                  End Sub)
-        done.Wait()
+        If Not done.Wait(TimeSpan.FromSeconds(90)) Then Throw New TimeoutException("the UI thread is stuck")
         If err IsNot Nothing Then err.Throw()
     End Sub
 
@@ -98,6 +98,7 @@ Public Module Harness
     Public ReadOnly Seen As New List(Of String)
     Private WithEvents Ticker As System.Windows.Forms.Timer
     Private LastHandled As Form
+    Private HandledCount As Integer
     Private ReadOnly Watched As New HashSet(Of Form)
 
     ''' <summary>
@@ -126,6 +127,7 @@ Public Module Harness
             AddHandler top.VisibleChanged, Sub(s, a) If Not CType(s, Form).Visible AndAlso LastHandled Is s Then LastHandled = Nothing
         End If
         Seen.Add(TextOf(top))
+        HandledCount += 1
         If Pending.Count > 0 Then
             Pending.Dequeue()(top)
         Else
@@ -149,7 +151,12 @@ Public Module Harness
         Return Sub(f)
                    Dim d As T = CType(f, T)
                    fillIn(d)
-                   d.BeginInvoke(New Action(AddressOf button(d).PerformClick))
+                   d.BeginInvoke(New Action(Sub()
+                                                ' a click that opened no other dialog leaves this one for the next handler
+                                                Dim before As Integer = HandledCount
+                                                button(d).PerformClick()
+                                                If HandledCount = before AndAlso LastHandled Is d Then LastHandled = Nothing
+                                            End Sub))
                End Sub
     End Function
 
