@@ -94,6 +94,25 @@ Public Class NetTests
     End Sub
 
     <Fact>
+    Public Sub AScheduledNetworkPatternWithoutItsHostLogsItsOwnName()
+        OnUi(Sub()
+                 FreshProcess()
+                 AvoidMinuteEnd()
+                 Dim now As Date = Date.Now
+                 Answer(Press(DialogResult.OK), Press(DialogResult.OK))
+                 Dim f As FormMain = StartWith(
+                     "Local, local, /none, /none, 0, -1, -1, False, , , True" & vbLf &
+                     "Lost, net, missing:21/pub, /tmp, 127, " & now.Hour & ", " & now.Minute & ", False, missing:21, u, True" & vbLf,
+                     Ftp.HostIni())
+                 Pump(1500)
+                 Dim errors() As String = File.ReadAllLines(DataFile("ErrorLogFile.txt"))
+                 Assert.EndsWith(" Lost バックアップ先のホストがありません。", errors(0))
+                 Assert.Equal("Lost by Timer1 バックアップ元のホストがありません", errors.Last())
+                 CloseProgram()
+             End Sub)
+    End Sub
+
+    <Fact>
     Public Sub HostsAreAddedEditedAndDeletedWithTheirPasswordsKeptEncrypted()
         OnUi(Sub()
                  Dim f As FormMain = StartWith("")
