@@ -177,8 +177,13 @@ Public Module Clicks
 
     ''' <summary>Clicks row `row` of the pattern list.</summary>
     Public Sub ClickRow(ByVal f As FormMain, ByVal row As Integer)
+        ClickAt(f.PictureBox1, 5 + row * LineHeight)
+    End Sub
+
+    ''' <summary>A left click at height y in the box, as its MouseClick handler receives it.</summary>
+    Public Sub ClickAt(ByVal box As PictureBox, ByVal y As Integer)
         Dim onClick As Reflection.MethodInfo = GetType(Control).GetMethod("OnMouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-        onClick.Invoke(f.PictureBox1, New Object() {New MouseEventArgs(MouseButtons.Left, 1, 10, 5 + row * LineHeight, 0)})
+        onClick.Invoke(box, New Object() {New MouseEventArgs(MouseButtons.Left, 1, 10, y, 0)})
     End Sub
 
     ''' <summary>Writes pattern.txt (and the ini when given) in a new working folder, then starts.</summary>

@@ -167,7 +167,7 @@ Public Class NetTests
                                                                     t.Enabled = False
                                                                     Dim dialog As ShowNetFoldersDialog = CType(d, ShowNetFoldersDialog)
                                                                     listed.Add(String.Join(",", NetFolders.Select(Function(n) n.Name)))
-                                                                    If row >= 0 Then ClickRowOf(dialog.PictureBox1, row)
+                                                                    If row >= 0 Then ClickAt(dialog.PictureBox1, 2 + row * CInt(myFont.Height * 1.2))
                                                                     pick(dialog).PerformClick()
                                                                 End Sub
                                          End Sub)
@@ -182,11 +182,6 @@ Public Class NetTests
                  Assert.Equal(Ftp.Address & "/pub", chosen)
                  CloseProgram()
              End Sub)
-    End Sub
-
-    Private Shared Sub ClickRowOf(ByVal box As PictureBox, ByVal row As Integer)
-        Dim onClick As Reflection.MethodInfo = GetType(Control).GetMethod("OnMouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-        onClick.Invoke(box, New Object() {New MouseEventArgs(MouseButtons.Left, 1, 10, 2 + row * CInt(myFont.Height * 1.2), 0)})
     End Sub
 
     <Fact>
