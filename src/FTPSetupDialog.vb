@@ -6,13 +6,14 @@ Public Class FTPSetupDialog
     Dim Sel As Integer
     Dim FTP_Addr As String
     Dim FTP_User As String
-    Dim FTP_PW As String
+    Dim FTP_PW As String = ""
     Dim FTP_temp() As FTPaddress
+    Dim FTPcounts_temp As Integer
 
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
         FTP_RootAddress = HostNameCombo.Text
         FTP_UserName = UserNameText.Text
-        FTP_Password = PassWordText.Text
+        FTP_Password = FTP_PW
         FTP_CryptedPW = EncryptString(FTP_Password, myPassWord)
         Me.DialogResult = Windows.Forms.DialogResult.OK
         Me.Close()
@@ -20,12 +21,14 @@ Public Class FTPSetupDialog
 
     Private Sub Cancel_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cancel_Button.Click
         FTP_Info = FTP_temp
+        FTPcounts = FTPcounts_temp
         Me.DialogResult = Windows.Forms.DialogResult.Cancel
         Me.Close()
     End Sub
 
     Private Sub FTPSetupDialog_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         FTP_temp = FTP_Info
+        FTPcounts_temp = FTPcounts
         HostNameCombo.Items.Clear()
 
         If FTPcounts > 0 Then

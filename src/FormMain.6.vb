@@ -360,16 +360,15 @@ Partial Public Class FormMain
             '----- ファイルを出力
             Try
                 inReader = My.Computer.FileSystem.OpenTextFileReader(bakFileName, System.Text.Encoding.Default)
-                outWriter = My.Computer.FileSystem.OpenTextFileWriter(PatternFileName, False, System.Text.Encoding.Default)
                 nextLine = inReader.ReadLine()
                 ' The first line must be exactly "Pattern Data", matching what the backup handler
                 ' writes.
                 If nextLine <> "Pattern Data" Then
                     MessageBox.Show("不正なバックアップファイルです。", "設定の復元", MessageBoxButtons.OK)
                     inReader.Close()
-                    outWriter.Close()
                     Exit Sub
                 End If
+                outWriter = My.Computer.FileSystem.OpenTextFileWriter(PatternFileName, False, System.Text.Encoding.Default)
                 While (True)
                     nextLine = inReader.ReadLine()
 
@@ -381,7 +380,6 @@ Partial Public Class FormMain
                 End While
                 outWriter.Close()
 
-                outWriter = My.Computer.FileSystem.OpenTextFileWriter(IniFileName, False, System.Text.Encoding.Default)
                 While (True)
                     nextLine = inReader.ReadLine()
 
@@ -398,6 +396,7 @@ Partial Public Class FormMain
                     outWriter.Close()
                     Exit Sub
                 End If
+                outWriter = My.Computer.FileSystem.OpenTextFileWriter(IniFileName, False, System.Text.Encoding.Default)
                 While (True)
                     nextLine = inReader.ReadLine()
 

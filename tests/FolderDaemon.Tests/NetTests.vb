@@ -32,6 +32,10 @@ Public Class NetTests
                  Dim dst As String = Path.Combine(dir, "dst")
                  Directory.CreateDirectory(dst)
                  Dim f As FormMain = StartWith(NetPattern("Net", dst), Ftp.HostIni())
+                 ' OK in the host dialog keeps the chosen host's password for the session
+                 Answer(Fill(Of FTPSetupDialog)(Sub(d) Return, Function(d) d.OK_Button))
+                 f.MenuSetupHost.PerformClick()
+                 Pump(100)
                  ClickRow(f, 0)
                  f.ExecButton.PerformClick()
                  Assert.Equal("line1" & vbCrLf & "line2" & vbCrLf, File.ReadAllText(Path.Combine(dst, "a.txt")))
@@ -137,8 +141,20 @@ Public Class NetTests
                                "パスワードは半角英数字です。", "このホスト名はすでに登録されています。変更しますか？"}, Seen.Where(Function(t) t <> "FTPホスト名設定").ToArray())
                  Assert.Equal(1, FTPcounts)
                  Assert.Equal("h:21", f.LabelHostName.Text)
+
+                 ' キャンセル puts back the hosts as they were, count included
+                 Dim hostsShown As Integer
+                 Answer(entries("h2:21", "u", "pw"), Fill(Of FTPSetupDialog)(Sub(d) Return, Function(d) d.Cancel_Button))
+                 f.MenuSetupHost.PerformClick()
+                 Pump(100)
+                 Answer(Fill(Of FTPSetupDialog)(Sub(d) hostsShown = d.HostNameCombo.Items.Count, Function(d) d.Cancel_Button))
+                 f.MenuSetupHost.PerformClick()
+                 Pump(100)
+                 Assert.Equal(1, hostsShown)
                  CloseProgram()
                  Dim ini As String = File.ReadAllText(DataFile("FolderDaemon.ini"))
+                 Assert.Contains("FTPcounts=1", ini)
+                 Assert.DoesNotContain("FTP_RootAddress(1)", ini)
                  Assert.Contains("FTP_RootAddress(0)=h:21", ini)
                  Assert.DoesNotContain("longer-password", ini)
 

@@ -64,17 +64,22 @@ Public Class SettingsTests
                  Assert.True(f.MenuSetupExecDispNo.Checked)
                  Assert.Contains("NoDispForm=True", File.ReadAllText(DataFile("FolderDaemon.ini")))
 
+                 ' a refused file leaves the file that its header guards as it was
+                 Dim patterns As String = File.ReadAllText(DataFile("pattern.txt"))
+                 Dim ini As String = File.ReadAllText(DataFile("FolderDaemon.ini"))
                  Dim bad As String = Path.Combine(Environment.CurrentDirectory, "bad.txt")
-                 File.WriteAllText(bad, "A, local, /s, /t, 127, 1, 2, True, , , True" & vbLf)
+                 File.WriteAllText(bad, "B, local, /s, /t, 127, 1, 2, True, , , True" & vbLf)
                  Answer(ChooseFile(f.OpenFileDialog1, bad), Press(DialogResult.OK))
                  f.MenuSetupPatternRecover.PerformClick()
                  Pump(100)
                  Assert.Equal("不正なバックアップファイルです。", Seen.Last())
+                 Assert.Equal(patterns, File.ReadAllText(DataFile("pattern.txt")))
                  File.WriteAllLines(bad, {"Pattern Data", "A, local, /s, /t, 127, 1, 2, True, , , True", "", "[Program]"})
                  Answer(ChooseFile(f.OpenFileDialog1, bad), Press(DialogResult.OK))
                  f.MenuSetupPatternRecover.PerformClick()
                  Pump(100)
                  Assert.Equal("不正なバックアップファイルです。", Seen.Last())
+                 Assert.Equal(ini, File.ReadAllText(DataFile("FolderDaemon.ini")))
                  CloseProgram()
              End Sub)
     End Sub
