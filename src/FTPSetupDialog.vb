@@ -27,7 +27,7 @@ Public Class FTPSetupDialog
     End Sub
 
     Private Sub FTPSetupDialog_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        FTP_temp = FTP_Info
+        FTP_temp = If(FTP_Info Is Nothing, Nothing, FTP_Info.Clone())
         FTPcounts_temp = FTPcounts
         HostNameCombo.Items.Clear()
 

@@ -142,9 +142,11 @@ Public Class NetTests
                  Assert.Equal(1, FTPcounts)
                  Assert.Equal("h:21", f.LabelHostName.Text)
 
-                 ' キャンセル puts back the hosts as they were, count included
+                 ' キャンセル puts back the hosts as they were, count and passwords included
                  Dim hostsShown As Integer
-                 Answer(entries("h2:21", "u", "pw"), Fill(Of FTPSetupDialog)(Sub(d) Return, Function(d) d.Cancel_Button))
+                 Answer(Fill(Of FTPSetupDialog)(Sub(d) d.PassWordText.Text = "changed", Function(d) d.EditButton), Press(DialogResult.Yes),
+                        entries("h2:21", "u", "pw"),
+                        Fill(Of FTPSetupDialog)(Sub(d) Return, Function(d) d.Cancel_Button))
                  f.MenuSetupHost.PerformClick()
                  Pump(100)
                  Answer(Fill(Of FTPSetupDialog)(Sub(d) hostsShown = d.HostNameCombo.Items.Count, Function(d) d.Cancel_Button))
