@@ -393,7 +393,6 @@ Partial Public Class FormMain
                 If nextLine <> "iniFile Data" Then
                     MessageBox.Show("不正なバックアップファイルです。", "設定の復元", MessageBoxButtons.OK)
                     inReader.Close()
-                    outWriter.Close()
                     Exit Sub
                 End If
                 outWriter = My.Computer.FileSystem.OpenTextFileWriter(IniFileName, False, System.Text.Encoding.Default)
