@@ -171,7 +171,7 @@ Public Class FTPSetupDialog
                         ' FTPcounts has already been lowered, so k up to FTPcounts covers the old
                         ' last index. Skipping the chosen host fills t from 0 to FTPcounts - 1.
                         For k As Integer = 0 To FTPcounts
-                            If FTP_copy(k).RootAddress <> HostNameCombo.Text Then
+                            If k <> i Then
                                 FTP_Info(t) = FTP_copy(k)
                                 t = t + 1
                             End If

@@ -8,10 +8,9 @@ Partial Public Class FormMain
 
     Private Sub PictureBox1_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBox1.MouseClick
 
-        ' CInt rounds to the nearest integer rather than truncating, so a click in the lower half
-        ' of a row selects the row below. For example, with LineHeight 20 and DispTop 0, e.Y = 40
-        ' gives 35 / 20 = 1.75, which becomes row 2.
-        SelNo = CInt((e.Y - 5) / LineHeight + DispTop)
+        ' Row k is drawn from k * LineHeight down to the next row, so integer division finds it.
+        ' For example, with LineHeight 20 and DispTop 0, e.Y = 39 gives row 1.
+        SelNo = e.Y \ LineHeight + DispTop
 
         ' A click below the last pattern clears the selection and disables every control that
         ' needs a selected pattern.
@@ -130,6 +129,7 @@ Partial Public Class FormMain
             End If
             y_pos = y_pos + myFont.Height
         Next i
+        g.Dispose()
 
         ' Up and down are first disabled, then re-enabled only where a move is possible. The first
         ' pattern cannot move up and the last cannot move down.

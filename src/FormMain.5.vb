@@ -406,10 +406,6 @@ Partial Public Class FormMain
         ReDim LogEnd(m - 1)
 
         If m > 0 Then
-            ' RetryCount is reset once per tick and shared by all due patterns. Each pattern runs
-            ' at least once, but once failures have raised the count to 2, every later pattern in
-            ' this tick gets a single attempt with no retry.
-            RetryCount = 0
             LogLines = 0
             ReDim LogText(0)
             If DebugOut = True Then
@@ -419,6 +415,8 @@ Partial Public Class FormMain
 
             For ii = 0 To m - 1
                 PNo = PaturnNo(ii)
+                ' Each due pattern gets its own two attempts, as a run from the menu does.
+                RetryCount = 0
                 If PatternData(PNo).LogOutut = True Then
                     ' The LogText lines written by this pattern occupy LogStart to LogEnd - 1.
                     ' Patterns without logging get 0 to 0, an empty range.
@@ -490,17 +488,17 @@ Partial Public Class FormMain
 
                     For ii = 0 To m - 1
                         Try
-                            ' This file is opened with append False for each pattern. After the
-                            ' loop LastLogFileName holds only the last due pattern's lines, and it
-                            ' is empty when that pattern does not log.
-                            myStreamWrite2 = My.Computer.FileSystem.OpenTextFileWriter(LastLogFileName, False, System.Text.Encoding.Default)
+                            ' The first due pattern empties this file and the later ones append,
+                            ' so after the loop it holds the lines of every logging pattern.
+                            myStreamWrite2 = My.Computer.FileSystem.OpenTextFileWriter(LastLogFileName, ii > 0, System.Text.Encoding.Default)
                             For PNo = LogStart(ii) To LogEnd(ii) - 1
                                 myStreamWrite2.WriteLine(LogText(PNo))
                             Next
                             If PatternData(PaturnNo(ii)).LogOutut = True Then
-                                ' In overwrite mode (LogAppendFlag False), each logging pattern
-                                ' replaces the previous pattern's lines in LogFileName.
-                                myStreamWrite = My.Computer.FileSystem.OpenTextFileWriter(LogFileName, LogAppendFlag, System.Text.Encoding.Default)
+                                ' In overwrite mode (LogAppendFlag False), only the first logging
+                                ' pattern replaces LogFileName; myStreamWrite is Nothing until then,
+                                ' and the later ones append.
+                                myStreamWrite = My.Computer.FileSystem.OpenTextFileWriter(LogFileName, LogAppendFlag Or myStreamWrite IsNot Nothing, System.Text.Encoding.Default)
                                 For PNo = LogStart(ii) To LogEnd(ii) - 1
                                     myStreamWrite.WriteLine(LogText(PNo))
                                 Next
@@ -573,16 +571,16 @@ Partial Public Class FormMain
     End Sub
 
     ''' <summary>
-    ''' Restores the ini from AutoBackup.txt with the same stop at the first empty line. The ini is
-    ''' truncated before the backup is opened.
+    ''' Restores the ini from AutoBackup.txt with the same stop at the first empty line. The backup
+    ''' is opened before the ini is truncated.
     ''' </summary>
     Private Sub ReadAutoBackup()
         '----< inifileのリストア >--------------------------------------
         Dim Filein As System.IO.TextReader
         Dim i As String
 
-        Dim myStreamWrite As System.IO.TextWriter = My.Computer.FileSystem.OpenTextFileWriter(IniFileName, False, System.Text.Encoding.Default)
         Filein = My.Computer.FileSystem.OpenTextFileReader(AutoBackupFileName, System.Text.Encoding.Default)
+        Dim myStreamWrite As System.IO.TextWriter = My.Computer.FileSystem.OpenTextFileWriter(IniFileName, False, System.Text.Encoding.Default)
         Do
             i = Filein.ReadLine
             If i Is Nothing Or i = "" Then Exit Do
@@ -724,6 +722,7 @@ Partial Public Class FormMain
                 [STop] = [STop] + myFont.Height
             Next PNo
         End If
+        g.Dispose()
 
         VScrollBar1.Top = 0
         ' A scroll bar's highest reachable Value is Maximum - LargeChange + 1. With LargeChange 10
@@ -811,8 +810,8 @@ Partial Public Class FormMain
 
             Loop
 
-            ' A file with one line or none is shown as "No Log Data".
-            If LogLines <= 1 Then
+            ' An empty file is shown as "No Log Data".
+            If LogLines = 0 Then
                 LogLines = 1
                 ReDim LogText(0)
                 LogText(0) = "No Log Data"

@@ -66,11 +66,11 @@ Partial Public Class FormMain
     Private Sub MenuLogFileDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuLogFileDelete.Click
         If LogFileName <> "" Then
             My.Computer.FileSystem.DeleteFile(LogFileName)
+            ' The file is recreated empty right after deletion, using the same encoding the viewers
+            ' read with.
+            Dim sw = New IO.StreamWriter(LogFileName, False, System.Text.Encoding.Default)
+            sw.Close()
         End If
-        ' The file is recreated empty right after deletion, using the same encoding the viewers
-        ' read with.
-        Dim sw = New IO.StreamWriter(LogFileName, False, System.Text.Encoding.Default)
-        sw.Close()
     End Sub
 
     '-----
@@ -124,11 +124,11 @@ Partial Public Class FormMain
     Private Sub MenuOptionFileDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuOptionFileDelete.Click
         If IgnoredFileName <> "" Then
             My.Computer.FileSystem.DeleteFile(IgnoredFileName)
+            ' The file is recreated empty right after deletion, using the same encoding the viewers
+            ' read with.
+            Dim sw = New IO.StreamWriter(IgnoredFileName, False, System.Text.Encoding.Default)
+            sw.Close()
         End If
-        ' The file is recreated empty right after deletion, using the same encoding the viewers
-        ' read with.
-        Dim sw = New IO.StreamWriter(IgnoredFileName, False, System.Text.Encoding.Default)
-        sw.Close()
     End Sub
 
     '-----
@@ -238,9 +238,8 @@ Partial Public Class FormMain
                 LogLines += 1
                 ReDim Preserve LogText(LogLines)
             End While
-            ' With no heading, LogLines <= 1 holds for an empty file and also for a file of
-            ' exactly one line. Either case is shown as "No Option Data".
-            If LogLines <= 1 Then
+            ' With no heading, LogLines stays 0 only for an empty file, shown as "No Option Data".
+            If LogLines = 0 Then
                 LogLines = 1
                 ReDim LogText(0)
                 LogText(0) = "No Option Data"

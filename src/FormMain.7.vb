@@ -117,8 +117,8 @@ Partial Public Class FormMain
                             PatternData(BackupNo).RootAddress = ""
                             PatternData(BackupNo).UserName = ""
                             PatternData(BackupNo).LogOutut = True
+                            BackupNo += 1 : ReDim Preserve PatternData(BackupNo)
                         End If
-                        BackupNo += 1 : ReDim Preserve PatternData(BackupNo)
                     End If
                 End While
             Catch ex As Exception
@@ -173,6 +173,7 @@ Partial Public Class FormMain
         If res = Windows.Forms.DialogResult.OK Then
             Dim g As Graphics = PictureBox1.CreateGraphics
             g.Clear(Color.White)
+            g.Dispose()
             ' By the spare-slot rule this slot already exists; ReDim Preserve only makes sure of
             ' it.
             ReDim Preserve PatternData(BackupNo)
@@ -194,6 +195,7 @@ Partial Public Class FormMain
                 If My.Computer.FileSystem.FileExists(PatternFileName) Then
                     Dim g As Graphics = PictureBox1.CreateGraphics
                     g.Clear(Color.White)
+                    g.Dispose()
                     Dim i As Integer
                     For i = 0 To BackupNo - 1
                         ' The row is found by name, not by SelNo. If the name was changed in the
@@ -249,6 +251,8 @@ Partial Public Class FormMain
             ' This leaves exactly BackupNo slots, without the spare one; the reload below restores
             ' it.
             ReDim Preserve PatternData(BackupNo - 1)
+            ' WritePattern leaves the file alone when no pattern is left, so it is emptied here.
+            If BackupNo = 0 Then My.Computer.FileSystem.WriteAllText(PatternFileName, "", False)
             WritePattern()
             SelNo = -1
         End If

@@ -377,8 +377,8 @@ Partial Public Class FormMain
             ReDim Preserve LogText(LogLines)
             LogText(LogLines) = ""
             LogLines = LogLines + 1
-            DispForm.Close()
         End If
+        DispForm.Close()
         Return ""
     End Function
 

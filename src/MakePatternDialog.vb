@@ -27,7 +27,7 @@ Public Class MakePatternDialog
         ' as unscheduled.
         If RadioAuto.Checked = True Then
             If TextHour.Text <> "" Then
-                Hour = CInt(TextHour.Text)
+                If Not Integer.TryParse(TextHour.Text, Hour) Then Hour = -1
                 ' Hours are accepted from 0 to 23 and minutes from 0 to 59, matching the 24-hour
                 ' label.
                 If Hour < 0 Or Hour > 23 Then
@@ -39,7 +39,7 @@ Public Class MakePatternDialog
                 Exit Sub
             End If
             If TextMinute.Text <> "" Then
-                Minute = CInt(TextMinute.Text)
+                If Not Integer.TryParse(TextMinute.Text, Minute) Then Minute = -1
                 If Minute < 0 Or Minute > 59 Then
                     MsgBox("自動実行の時刻が不正です。", MsgBoxStyle.Exclamation)
                     Exit Sub
@@ -277,6 +277,12 @@ Public Class MakePatternDialog
         ' Browsing a network source needs at least one FTP host and Decryption True.
         If FTPcounts = 0 Or Decryption = False Then
             MsgBox("FTPホストを設定してください。", MsgBoxStyle.Exclamation)
+            ButtonSource.Enabled = True
+            Exit Sub
+        End If
+        ' A typed address that matches no list entry is rejected here, as OK does.
+        If ComboBox1.SelectedIndex < 0 Then
+            MsgBox("FTPアドレスの指定が不正です。", MsgBoxStyle.Exclamation)
             ButtonSource.Enabled = True
             Exit Sub
         End If

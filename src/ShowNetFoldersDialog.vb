@@ -101,6 +101,7 @@ Public Class ShowNetFoldersDialog
                 textY += ShowLineHeight
             Next
         End If
+        g.Dispose()
 
         ' Value is set before Maximum is recomputed, so Top must already lie within the old range
         ' or the assignment throws.

@@ -81,8 +81,14 @@ Public Class NetTests
                      "Local, local, " & dir & "/src, " & dir & "/local, " & today & ", " & now.Hour & ", " & now.Minute & ", True, , , True" & vbLf &
                      NetPattern("Net", dir & "/net", 127, now.Hour, now.Minute) &
                      "Other, local, " & dir & "/src, " & dir & "/other, " & tomorrow & ", " & now.Hour & ", " & now.Minute & ", False, , , True" & vbLf,
-                     Ftp.HostIni())
+                     "[Program]" & vbLf & "LogAppendFlag=False" & vbLf & Ftp.HostIni())
                  Pump(1500)
+                 ' the last-run log and the overwritten log both hold the lines of both runs
+                 For Each logFile As String In {"LogData.txt", "FolderDaemonLog.txt"}
+                     Dim lines() As String = File.ReadAllLines(DataFile(logFile))
+                     Assert.Equal("Local", lines(0))
+                     Assert.Contains("Net", lines)
+                 Next
                  Assert.True(File.Exists(Path.Combine(dir, "local", "x.txt")))
                  Assert.True(File.Exists(Path.Combine(dir, "net", "a.txt")))
                  Assert.False(File.Exists(Path.Combine(dir, "other", "x.txt")))
@@ -103,9 +109,11 @@ Public Class NetTests
                  FreshProcess()
                  AvoidMinuteEnd()
                  Dim now As Date = Date.Now
+                 Dim target As String = NewWorkFolder()
                  Answer(Press(DialogResult.OK), Press(DialogResult.OK))
+                 ' Lost runs after Net in the same tick, and must not take Net's user and password
                  Dim f As FormMain = StartWith(
-                     "Local, local, /none, /none, 0, -1, -1, False, , , True" & vbLf &
+                     NetPattern("Net", target, 127, now.Hour, now.Minute) &
                      "Lost, net, missing:21/pub, /tmp, 127, " & now.Hour & ", " & now.Minute & ", False, missing:21, u, True" & vbLf,
                      Ftp.HostIni())
                  Pump(1500)
@@ -175,7 +183,7 @@ Public Class NetTests
     Public Sub TheFolderDialogListsTheHostsFoldersToOpenGoUpAndSelect()
         OnUi(Sub()
                  FreshProcess()
-                 Dim f As FormMain = StartWith("", Ftp.HostIni())
+                 Dim f As FormMain = StartWith("")
                  Dim listed As New List(Of String)
                  Dim chosen As String = Nothing
                  Dim browse = Function(pick As Func(Of ShowNetFoldersDialog, ToolStripMenuItem), row As Integer) _
@@ -189,13 +197,23 @@ Public Class NetTests
                                                                     pick(dialog).PerformClick()
                                                                 End Sub
                                          End Sub)
-                 Answer(Fill(Of MakePatternDialog)(Sub(d) d.NetworkRadioButton.Checked = True, Function(d) d.ButtonSource),
+                 ' with no host yet, network asks for one; the host it shows is not yet chosen in the list
+                 Answer(Sub(d) d.BeginInvoke(New Action(Sub() CType(d, MakePatternDialog).NetworkRadioButton.Checked = True)), Press(DialogResult.OK),
+                        Fill(Of FTPSetupDialog)(Sub(d)
+                                                    d.HostNameCombo.Text = Ftp.Address
+                                                    d.UserNameText.Text = FtpServer.User
+                                                    d.PassWordText.Text = FtpServer.Password
+                                                End Sub, Function(d) d.AddButton),
+                        Fill(Of FTPSetupDialog)(Sub(d) Return, Function(d) d.OK_Button),
+                        Fill(Of MakePatternDialog)(Sub(d) Return, Function(d) d.ButtonSource), Press(DialogResult.OK),
+                        Fill(Of MakePatternDialog)(Sub(d) d.ComboBox1.SelectedIndex = 0, Function(d) d.ButtonSource),
                         browse(Function(d) d.MenuOpen, 0),
                         browse(Function(d) d.MenuUpper, -1),
                         browse(Function(d) d.MenuSelect, 0),
                         Fill(Of MakePatternDialog)(Sub(d) chosen = d.TextSource.Text, Function(d) d.Cancel_Button))
                  f.MenuFilePattern.PerformClick()
                  Pump(100)
+                 Assert.Contains("FTPアドレスの指定が不正です。", Seen)
                  Assert.Equal({"pub", "sub", "pub"}, listed.ToArray())
                  Assert.Equal(Ftp.Address & "/pub", chosen)
                  CloseProgram()

@@ -25,7 +25,7 @@ Public Class PatternTests
                  Assert.True(f.MenuFileEdit.Enabled And f.MenuFileDelete.Enabled And f.MenuFileExec.Enabled And f.ExecButton.Enabled And f.LowerButton.Enabled)
                  Assert.False(f.UpperButton.Enabled)
 
-                 ClickRow(f, 1)
+                 ClickAt(f.PictureBox1, 2 * LineHeight - 2) ' the lower part of row 1
                  Assert.True(f.Panel5.Visible)
                  Assert.Equal("127.0.0.1:21", f.LabelHostName.Text)
                  Assert.Equal("user", f.LabelUserName.Text)
@@ -59,6 +59,7 @@ Public Class PatternTests
                                                        d.RadioAuto.Checked = True
                                                        d.TextHour.Text = "24"
                                                    End Sub, ok), Press(DialogResult.OK),
+                        Fill(Of MakePatternDialog)(Sub(d) d.TextHour.Text = "ab", ok), Press(DialogResult.OK),
                         Fill(Of MakePatternDialog)(Sub(d)
                                                        d.TextHour.Text = "3"
                                                        d.TextMinute.Text = ""
@@ -79,6 +80,7 @@ Public Class PatternTests
                  Pump(100)
                  Assert.Equal({"パターン作製", "パターン名を指定してください。", "パターン作製", "バックアップ元フォルダーを指定してください。",
                                "パターン作製", "バックアップ先フォルダーを指定してください。", "パターン作製", "自動実行の時刻が不正です。",
+                               "パターン作製", "自動実行の時刻が不正です。",
                                "パターン作製", "自動実行の時刻を指定してください。", "パターン作製", "自動実行の時刻が不正です。",
                                "パターン作製", "自動実行の曜日を指定してください。", "パターン作製"}, Seen.ToArray())
                  Assert.Equal({"New, local, /tmp/My Data, /tmp/Backup, 65, 3, 7, False, , , False"}, PatternLines())
@@ -112,6 +114,14 @@ Public Class PatternTests
                  Assert.Equal(2, lines.Length)
                  Assert.StartsWith("A, local", lines(0))
                  Assert.StartsWith("C, local", lines(1))
+
+                 ' the last pattern can be deleted too, and stays deleted
+                 For i As Integer = 1 To 2
+                     ClickRow(f, 0)
+                     f.MenuFileDelete.PerformClick()
+                 Next
+                 Assert.Equal(0, BackupNo)
+                 Assert.Empty(PatternLines())
                  CloseProgram()
              End Sub)
     End Sub
