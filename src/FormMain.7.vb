@@ -252,7 +252,7 @@ Partial Public Class FormMain
             ' it.
             ReDim Preserve PatternData(BackupNo - 1)
             ' WritePattern leaves the file alone when no pattern is left, so it is emptied here.
-            If BackupNo = 0 Then My.Computer.FileSystem.WriteAllText(PatternFileName, "", False)
+            If BackupNo = 0 Then My.Computer.FileSystem.WriteAllText(PatternFileName, "", False, System.Text.Encoding.Default)
             WritePattern()
             SelNo = -1
         End If
