@@ -21,9 +21,10 @@ Partial Public Class FormMain
         '記録されていない場合はFTPリストを検索する。
         Dim SrcWithoutFolder As String = GetBefore(SourceFolder, "/")
         ' Credentials are looked up again only when the root differs from the one used last. If
-        ' several entries match, the last one wins. If none match, the user name stays empty.
+        ' several entries match, the last one wins. If none match, no host is kept and the user
+        ' name stays empty.
         If FTP_RootAddress <> SrcWithoutFolder Then
-            FTP_RootAddress = SrcWithoutFolder : FTP_UserName = "" : FTP_Password = ""
+            FTP_RootAddress = "" : FTP_UserName = "" : FTP_Password = ""
             'SourceFolderのRootアドレスの情報がリストに登録されている場合を検索する・
             For ii As Integer = 0 To FTPcounts - 1
                 If FTP_Info(ii).RootAddress = SrcWithoutFolder Then
