@@ -1,3 +1,7 @@
+Option Strict On
+Option Explicit On
+Option Infer Off
+
 Imports System
 Imports System.IO.Directory
 Imports System.IO.File
@@ -8,6 +12,7 @@ Imports System.ComponentModel
 
 Partial Public Class FormMain
     Inherits System.Windows.Forms.Form
+#Region "Windows Form Designer generated code"
 
     ''' <summary>
     ''' Every WithEvents field stays Nothing until InitializeComponent assigns it, so no control may
@@ -160,6 +165,8 @@ Partial Public Class FormMain
     Friend WithEvents MenuErrorFileDelete As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MenuHelpAbout As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ContextMenuExit As System.Windows.Forms.MenuItem
+
+#End Region
 
     ''' <summary>
     ''' As a Boolean field, this starts as False until code sets it.

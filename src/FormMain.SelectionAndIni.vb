@@ -2,9 +2,6 @@ Option Strict Off
 Option Explicit On
 Partial Public Class FormMain
     Inherits System.Windows.Forms.Form
-#Region " Windows フォーム デザイナで生成されたコード "
-
-#End Region
 
     Private Sub PictureBox1_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBox1.MouseClick
 
