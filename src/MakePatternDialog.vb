@@ -57,25 +57,25 @@ Public Class MakePatternDialog
                 Day = 127
             Else
                 If SundayBox.Checked = True Then
-                    Day += 1
+                    Day += Sunday
                 End If
                 If MondayBox.Checked = True Then
-                    Day += 2
+                    Day += Monday
                 End If
                 If TuesdayBox.Checked = True Then
-                    Day += 4
+                    Day += Tuesday
                 End If
                 If WednesdayBox.Checked = True Then
-                    Day += 8
+                    Day += Wednesday
                 End If
                 If ThursdayBox.Checked = True Then
-                    Day += 16
+                    Day += Thursday
                 End If
                 If FridayBox.Checked = True Then
-                    Day += 32
+                    Day += Friday
                 End If
                 If SatdayBox.Checked = True Then
-                    Day += 64
+                    Day += Saturday
                 End If
             End If
             If Day = 0 Then
