@@ -1,6 +1,6 @@
 Public Class FTPSetupDialog
     ''' <summary>
-    ''' FTP_PW is written both by CHeckInput and by a change of selection, so it holds whichever of
+    ''' FTP_PW is written both by CheckInput and by a change of selection, so it holds whichever of
     ''' the two ran last.
     ''' </summary>
     Dim Sel As Integer
@@ -64,7 +64,7 @@ Public Class FTPSetupDialog
 
         If HostNameCombo.Text <> "" Then
             Dim i As Integer
-            If CHeckInput() Then
+            If CheckInput() Then
                 For i = 0 To FTPcounts - 1
                     If FTP_Addr = FTP_Info(i).RootAddress Then
                         If MsgBox("このホスト名はすでに登録されています。変更しますか？", MsgBoxStyle.Question + MsgBoxStyle.YesNo) = MsgBoxResult.No Then
@@ -95,7 +95,7 @@ Public Class FTPSetupDialog
                 End If
 
             End If
-            ' The list is rebuilt even when CHeckInput failed. s stays 0 when no entry matches
+            ' The list is rebuilt even when CheckInput failed. s stays 0 when no entry matches
             ' FTP_Addr, so the first entry is then selected.
             HostNameCombo.Items.Clear()
             For i = 0 To FTPcounts - 1
@@ -116,7 +116,7 @@ Public Class FTPSetupDialog
 
     Private Sub EditButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EditButton.Click
         If HostNameCombo.Text <> "" Then
-            If CHeckInput() Then
+            If CheckInput() Then
                 Dim i As Integer
                 For i = 0 To FTPcounts - 1
 
@@ -238,7 +238,7 @@ Public Class FTPSetupDialog
     ''' FTP_Addr, FTP_User and FTP_PW are set as each check runs, even when it returns False, and
     ''' the Add and Edit handlers read these fields afterwards.
     ''' </summary>
-    Private Function CHeckInput() As Boolean
+    Private Function CheckInput() As Boolean
 
         FTP_Addr = HostNameCombo.Text
         If FTP_Addr <> "" Then

@@ -55,9 +55,9 @@ Partial Public Class FormMain
     End Sub
 
     Private Sub FormMain_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
-        ' Unless bColseFlag is set, closing hides the window to the tray area instead of ending
+        ' Unless bCloseFlag is set, closing hides the window to the tray area instead of ending
         ' the program. WriteIniFile runs in both cases.
-        If bColseFlag = False Then
+        If bCloseFlag = False Then
             Me.WindowState = FormWindowState.Minimized
             Me.ShowInTaskbar = False
             e.Cancel = True

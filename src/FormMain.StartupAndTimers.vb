@@ -52,7 +52,7 @@ Partial Public Class FormMain
         '---<<コンテキストメニューの終了を選択したとき>>---
         If MsgBox("FolderDaemonpを終了します。", MsgBoxStyle.OkCancel Or MsgBoxStyle.Question) = MsgBoxResult.Ok Then
             ' Set before Close(), so the flag is already true when the closing handlers run.
-            bColseFlag = True
+            bCloseFlag = True
             ' コンテキストメニューの終了
             Me.Close()
         End If
@@ -64,19 +64,19 @@ Partial Public Class FormMain
         If m.Msg = WM_QUERYENDSESSION Then
             ' Set before the base WndProc handles the message, so the flag is already true if the
             ' session end closes the form.
-            bColseFlag = True   ' クローズフラグセット
+            bCloseFlag = True   ' クローズフラグセット
         End If
         MyBase.WndProc(m)
     End Sub
 
     Private Sub FormMain_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
-        Dim sStartMenu As String        ' スタートメニューフォルダー
+        Dim sDataFolder As String       ' データフォルダー
         Dim bDataExists As Boolean      ' データ格納ディレクトリの存在
 
         Dim myStreamWrite As System.IO.StreamWriter
 
-        bColseFlag = False       ' クローズフラグ初期化
+        bCloseFlag = False       ' クローズフラグ初期化
 
         Decryption = True
 
@@ -95,23 +95,23 @@ Partial Public Class FormMain
         '----< ファイル関係の設定 >-----------------------------------
 
         '----< Windows領域に "フォルダデーモン" フォルダー名作成 >-------
-        sStartMenu = "C:\" & My.Application.Info.Title
+        sDataFolder = "C:\" & My.Application.Info.Title
         ' Every data file lives in a folder named after the application title at the root of drive
         ' C.
-        IniFileName = sStartMenu & "\" & My.Application.Info.Title & ".ini"
-        PatternFileName = sStartMenu & "\pattern.txt"
-        LogFileName = sStartMenu & "\FolderDaemonLog.txt"
-        IgnoredFileName = sStartMenu & "\IgnoredFile.txt"
-        ErrorLogFileName = sStartMenu & "\ErrorLogFile.txt"
-        LastLogFileName = sStartMenu & "\LogData.txt"
-        AutoBackupFileName = sStartMenu & "\AutoBackup.txt"
+        IniFileName = sDataFolder & "\" & My.Application.Info.Title & ".ini"
+        PatternFileName = sDataFolder & "\pattern.txt"
+        LogFileName = sDataFolder & "\FolderDaemonLog.txt"
+        IgnoredFileName = sDataFolder & "\IgnoredFile.txt"
+        ErrorLogFileName = sDataFolder & "\ErrorLogFile.txt"
+        LastLogFileName = sDataFolder & "\LogData.txt"
+        AutoBackupFileName = sDataFolder & "\AutoBackup.txt"
 
         ' Any failure creating the folder or the empty files shows the message and ends the
         ' program at once.
         Try
-            bDataExists = My.Computer.FileSystem.DirectoryExists(sStartMenu)
+            bDataExists = My.Computer.FileSystem.DirectoryExists(sDataFolder)
             If Not bDataExists Then
-                My.Computer.FileSystem.CreateDirectory(sStartMenu)
+                My.Computer.FileSystem.CreateDirectory(sDataFolder)
             End If
 
             bDataExists = My.Computer.FileSystem.FileExists(PatternFileName)
@@ -785,7 +785,7 @@ Partial Public Class FormMain
             ' the application exits.
             Call WritePattern()                    ' パターンファイルの書込み
             Call WriteIniFile()                    ' Iniファイルの書込み
-            bColseFlag = True
+            bCloseFlag = True
             System.Windows.Forms.Application.Exit()   ' パターン実行終了
         End If
     End Sub

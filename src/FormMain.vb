@@ -171,7 +171,7 @@ Partial Public Class FormMain
     ''' <summary>
     ''' As a Boolean field, this starts as False until code sets it.
     ''' </summary>
-    Private bColseFlag As Boolean
+    Private bCloseFlag As Boolean
     ''' <summary>
     ''' &amp;H11 is the Windows message sent to top-level windows when the user session is ending.
     ''' It is Shared but not Const, so any code in this class can still reassign it.

@@ -135,10 +135,10 @@ Public Class MakePatternDialog
     ''' Guards EveryDayButton_CheckedChanged: while True, a change that code makes to EveryDayButton
     ''' neither clears nor reloads the weekday boxes.
     ''' </summary>
-    Private Flag As Boolean
+    Private SettingDays As Boolean
     Private Sub MakePatternDialog_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim i As Integer
-        Flag = True
+        SettingDays = True
         If FTPcounts > 0 Then
             ComboBox1.Items.Clear()
             For i = 0 To FTPcounts - 1
@@ -251,7 +251,7 @@ Public Class MakePatternDialog
                 FTP_Password = FTP_Info(0).PassWord
             End If
         End If
-        Flag = False
+        SettingDays = False
     End Sub
 
     Private Sub ButtonSource_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ButtonSource.Click
@@ -349,14 +349,14 @@ Public Class MakePatternDialog
             Panel2.Enabled = True
             Panel5.Enabled = True
             dt = Date.Now
-            ' Flag stops EveryDayButton's handler from clearing the weekday boxes when it is
+            ' SettingDays stops EveryDayButton's handler from clearing the weekday boxes when it is
             ' checked below.
-            Flag = True
+            SettingDays = True
             TextHour.Text = CStr(dt.Hour)
             TextMinute.Text = CStr(dt.Minute)
             EveryDayButton.Checked = True
         End If
-        Flag = False
+        SettingDays = False
     End Sub
 
     Private Sub RadioNotAuto_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles RadioNotAuto.CheckedChanged
@@ -400,7 +400,7 @@ Public Class MakePatternDialog
     ''' unchecked only by the weekday handlers or by code.
     ''' </summary>
     Private Sub EveryDayButton_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles EveryDayButton.CheckedChanged
-        If Flag = False Then
+        If SettingDays = False Then
             If EveryDayButton.Checked = True Then
                 SundayBox.Checked = False
                 MondayBox.Checked = False
@@ -410,9 +410,9 @@ Public Class MakePatternDialog
                 FridayBox.Checked = False
                 SatdayBox.Checked = False
             Else
-                ' An uncheck that arrives with Flag False reloads the weekday boxes from the saved
-                ' PatternDefine.DayOfWeek. A saved 127 checks EveryDayButton again instead.
-                Flag = True
+                ' An uncheck that arrives with SettingDays False reloads the weekday boxes from the
+                ' saved PatternDefine.DayOfWeek. A saved 127 checks EveryDayButton again instead.
+                SettingDays = True
                 If PatternDefine.DayOfWeek >= 0 Then
                     If PatternDefine.DayOfWeek = 127 Then
                         EveryDayButton.Checked = True
@@ -440,7 +440,7 @@ Public Class MakePatternDialog
                         End If
                     End If
                 End If
-                Flag = False
+                SettingDays = False
             End If
         End If
     End Sub
@@ -459,60 +459,60 @@ Public Class MakePatternDialog
     End Sub
 
     Private Sub MondayBox_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MondayBox.CheckedChanged
-        ' Raising Flag keeps the EveryDayButton uncheck below from reloading saved weekdays on top
-        ' of the user's choice.
-        Flag = True
+        ' Raising SettingDays keeps the EveryDayButton uncheck below from reloading saved weekdays
+        ' on top of the user's choice.
+        SettingDays = True
         If MondayBox.Checked = True Then
             EveryDayButton.Checked = False
         End If
-        Flag = False
+        SettingDays = False
     End Sub
 
     Private Sub TuesdayBox_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TuesdayBox.CheckedChanged
-        Flag = True
+        SettingDays = True
         If TuesdayBox.Checked = True Then
             EveryDayButton.Checked = False
         End If
-        Flag = False
+        SettingDays = False
     End Sub
 
     Private Sub WednesdayBox_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles WednesdayBox.CheckedChanged
-        Flag = True
+        SettingDays = True
         If WednesdayBox.Checked = True Then
             EveryDayButton.Checked = False
         End If
-        Flag = False
+        SettingDays = False
     End Sub
 
     Private Sub ThursdayBox_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ThursdayBox.CheckedChanged
-        Flag = True
+        SettingDays = True
         If ThursdayBox.Checked = True Then
             EveryDayButton.Checked = False
         End If
-        Flag = False
+        SettingDays = False
     End Sub
 
     Private Sub FridayBox_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles FridayBox.CheckedChanged
-        Flag = True
+        SettingDays = True
         If FridayBox.Checked = True Then
             EveryDayButton.Checked = False
         End If
-        Flag = False
+        SettingDays = False
     End Sub
 
     Private Sub SatdayBox_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles SatdayBox.CheckedChanged
-        Flag = True
+        SettingDays = True
         If SatdayBox.Checked = True Then
             EveryDayButton.Checked = False
         End If
-        Flag = False
+        SettingDays = False
     End Sub
 
     Private Sub SundayBox_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles SundayBox.CheckedChanged
-        Flag = True
+        SettingDays = True
         If SundayBox.Checked = True Then
             EveryDayButton.Checked = False
         End If
-        Flag = False
+        SettingDays = False
     End Sub
 End Class

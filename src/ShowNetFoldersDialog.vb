@@ -1,6 +1,6 @@
 Public Class ShowNetFoldersDialog
 
-    Private Sub OK_Button_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
+    Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
         Action = "select"
         Me.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.Close()
@@ -77,21 +77,21 @@ Public Class ShowNetFoldersDialog
         Dim g As Graphics = PictureBox1.CreateGraphics
         g.Clear(Color.White)
         If NetFolderCount > 0 Then
-            Dim HostName, LastAccess, ResLine As String
+            Dim FolderName, LastAccess, ResLine As String
             Dim w As Integer
             Dim textY As Integer = 0
             Dim textX As Integer = 5
             For i = Top To NetFolderCount - 1
-                HostName = NetFolders(i).Name
+                FolderName = NetFolders(i).Name
                 LastAccess = NetFolders(i).LastAccess
                 ' Always adds at least one space, then pads until the name is 340 px wide, so the
                 ' dates line up as a column.
                 Do
-                    HostName = HostName & " "
-                    Dim sz As SizeF = g.MeasureString(HostName & LastAccess, myFont)
+                    FolderName = FolderName & " "
+                    Dim sz As SizeF = g.MeasureString(FolderName & LastAccess, myFont)
                     w = sz.Width
                 Loop Until w >= 340
-                ResLine = HostName & LastAccess & "    " & NetFolders(i).Attribute
+                ResLine = FolderName & LastAccess & "    " & NetFolders(i).Attribute
                 If i = SelLine Then
                     g.FillRectangle(Brushes.Blue, 1, textY, PictureBox1.Width - 4, ShowLineHeight)
                     g.DrawString(ResLine, myFont, Brushes.White, textX, textY)

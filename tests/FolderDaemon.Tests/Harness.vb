@@ -84,7 +84,7 @@ Public Module Harness
     Public Sub CloseProgram()
         Dim f As FormMain = Global.FolderDaemon.My.MyProject.Forms.FormMain
         f.Timer1.Enabled = False
-        f.GetType().GetField("bColseFlag", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(f, True)
+        f.GetType().GetField("bCloseFlag", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(f, True)
         f.Close()
         For Each other As Form In New List(Of Form)(Application.OpenForms.Cast(Of Form)())
             other.Close()
