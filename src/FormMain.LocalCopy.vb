@@ -147,8 +147,7 @@ Partial Public Class FormMain
             Return "バックアップ元のフォルダがありません"
         ElseIf My.Computer.FileSystem.DirectoryExists(GetBefore(TargetFolder, "\"c)) = False Then
             Dim f As IO.TextWriter = My.Computer.FileSystem.OpenTextFileWriter(ErrorLogFileName, True, System.Text.Encoding.Default)
-            Dim line As String = sDate & " " & PatternData(PatNo).PatternName & " バックアップ先のドライブがありません。"
-            f.WriteLine(line)
+            f.WriteLine(sDate & " " & PatternData(PatNo).PatternName & " バックアップ先のドライブがありません。")
             f.Close()
             ReDim Preserve LogText(LogLines)
             LogText(LogLines) = "バックアップ先のドライブがありません。"
@@ -177,8 +176,7 @@ Partial Public Class FormMain
                     My.Computer.FileSystem.CreateDirectory(PatternData(PatNo).TargetFolder)
                 Catch ex As Exception
                     Dim f As IO.TextWriter = My.Computer.FileSystem.OpenTextFileWriter(ErrorLogFileName, True, System.Text.Encoding.Default)
-                    Dim line As String = sDate & " " & PatternData(PatNo).PatternName & " バックアップ先のフォルダが作れません。"
-                    f.WriteLine(line)
+                    f.WriteLine(sDate & " " & PatternData(PatNo).PatternName & " バックアップ先のフォルダが作れません。")
                     f.Close()
                     ReDim Preserve LogText(LogLines)
                     LogText(LogLines) = "バックアップ先のフォルダが作れません。"
@@ -253,9 +251,8 @@ Partial Public Class FormMain
                                             UpDateNo = UpDateNo + 1
                                         Catch ex As Exception
                                             Dim f As IO.TextWriter = My.Computer.FileSystem.OpenTextFileWriter(ErrorLogFileName, True, System.Text.Encoding.Default)
-                                            Dim line As String = sDate & " " & PatternData(PatNo).PatternName & " 更新　" & oldFile & _
-                                            "  コピーが作れません。"
-                                            f.WriteLine(line)
+                                            f.WriteLine(sDate & " " & PatternData(PatNo).PatternName & " 更新　" & oldFile & _
+                                            "  コピーが作れません。")
                                             f.Close()
                                             ReDim Preserve LogText(LogLines)
                                             LogText(LogLines) = "更新　" & oldFile & _
@@ -289,9 +286,8 @@ Partial Public Class FormMain
                                         CopyNo = CopyNo + 1
                                     Catch ex As Exception
                                         Dim f As IO.TextWriter = My.Computer.FileSystem.OpenTextFileWriter(ErrorLogFileName, True, System.Text.Encoding.Default)
-                                        Dim line As String = sDate & " " & PatternData(PatNo).PatternName & " 複写　" & oldFile & _
-                                        "  コピーが作れません。"
-                                        f.WriteLine(line)
+                                        f.WriteLine(sDate & " " & PatternData(PatNo).PatternName & " 複写　" & oldFile & _
+                                        "  コピーが作れません。")
                                         f.Close()
                                         ReDim Preserve LogText(LogLines)
                                         LogText(LogLines) = "複写　" & oldFile & _

@@ -61,10 +61,9 @@ Partial Public Class FormMain
         If FTP_UserName = "" Then
             ' Each failure appends one line to ErrorLogFileName in the system default code page
             ' and adds its own lines to LogText.
-            Dim Tep As TextWriter = My.Computer.FileSystem.OpenTextFileWriter(ErrorLogFileName, True, System.Text.Encoding.Default)
-            Dim stre As String = CurrNowTime & " " & PatternData(PatNo).PatternName & " バックアップ先のホストがありません。"
-            Tep.WriteLine(stre)
-            Tep.Close()
+            Dim errWriter As TextWriter = My.Computer.FileSystem.OpenTextFileWriter(ErrorLogFileName, True, System.Text.Encoding.Default)
+            errWriter.WriteLine(CurrNowTime & " " & PatternData(PatNo).PatternName & " バックアップ先のホストがありません。")
+            errWriter.Close()
 
             ReDim Preserve LogText(LogLines)
             LogText(LogLines) = "バックアップ元のホストがありません。"
@@ -97,10 +96,9 @@ Partial Public Class FormMain
         'ログファイルに "バックアップ元のフォルダがありません。"を書き出し
         '処理を終了する。
         If NetFolderCount = 0 Then
-            Dim Tep As TextWriter = My.Computer.FileSystem.OpenTextFileWriter(ErrorLogFileName, True, System.Text.Encoding.Default)
-            Dim stre As String = CurrNowTime & " " & PatternData(PatNo).PatternName & " バックアップ元のフォルダがありません。"
-            Tep.WriteLine(stre)
-            Tep.Close()
+            Dim errWriter As TextWriter = My.Computer.FileSystem.OpenTextFileWriter(ErrorLogFileName, True, System.Text.Encoding.Default)
+            errWriter.WriteLine(CurrNowTime & " " & PatternData(PatNo).PatternName & " バックアップ元のフォルダがありません。")
+            errWriter.Close()
 
             ReDim Preserve LogText(LogLines)
             LogText(LogLines) = "バックアップ元のフォルダがありません。"
@@ -122,10 +120,9 @@ Partial Public Class FormMain
         'ログファイルに "バックアップ先のドライブがありません。"を書き出し
         '処理を終了する。
         If Not My.Computer.FileSystem.DirectoryExists(GetBefore(TargetFolder, "\")) Then
-            Dim Tep As TextWriter = My.Computer.FileSystem.OpenTextFileWriter(ErrorLogFileName, True, System.Text.Encoding.Default)
-            Dim stre As String = CurrNowTime & " " & PatternData(PatNo).PatternName & " バックアップ先のドライブがありません。"
-            Tep.WriteLine(stre)
-            Tep.Close()
+            Dim errWriter As TextWriter = My.Computer.FileSystem.OpenTextFileWriter(ErrorLogFileName, True, System.Text.Encoding.Default)
+            errWriter.WriteLine(CurrNowTime & " " & PatternData(PatNo).PatternName & " バックアップ先のドライブがありません。")
+            errWriter.Close()
 
             ReDim Preserve LogText(LogLines)
             LogText(LogLines) = "バックアップ先のドライブがありません。"
@@ -154,10 +151,9 @@ Partial Public Class FormMain
                     My.Computer.FileSystem.CreateDirectory(PatternData(PatNo).TargetFolder)
 
                 Catch ex As Exception
-                    Dim Tep As TextWriter = My.Computer.FileSystem.OpenTextFileWriter(ErrorLogFileName, True, System.Text.Encoding.Default)
-                    Dim stre As String = CurrNowTime & " " & PatternData(PatNo).PatternName & " バックアップ先のフォルダが作れません。"
-                    Tep.WriteLine(stre)
-                    Tep.Close()
+                    Dim errWriter As TextWriter = My.Computer.FileSystem.OpenTextFileWriter(ErrorLogFileName, True, System.Text.Encoding.Default)
+                    errWriter.WriteLine(CurrNowTime & " " & PatternData(PatNo).PatternName & " バックアップ先のフォルダが作れません。")
+                    errWriter.Close()
 
                     ReDim Preserve LogText(LogLines)
                     LogText(LogLines) = "バックアップ先のフォルダが作れません。"
@@ -205,10 +201,9 @@ Partial Public Class FormMain
                     'バックアップ先のファイルが存在するか
                     'バックアップファイルのフォルダが存在しない場合は作成する
                     If Not IsUnderFolder(PatternData(PatNo).TargetFolder, Dest) Then
-                        Dim Tep As TextWriter = My.Computer.FileSystem.OpenTextFileWriter(ErrorLogFileName, True, System.Text.Encoding.Default)
-                        Dim stre As String = CurrNowTime & " " & PatternData(PatNo).PatternName & " 複写　" & Src & "  コピーが作れません。"
-                        Tep.WriteLine(stre)
-                        Tep.Close()
+                        Dim errWriter As TextWriter = My.Computer.FileSystem.OpenTextFileWriter(ErrorLogFileName, True, System.Text.Encoding.Default)
+                        errWriter.WriteLine(CurrNowTime & " " & PatternData(PatNo).PatternName & " 複写　" & Src & "  コピーが作れません。")
+                        errWriter.Close()
 
                         ReDim Preserve LogText(LogLines)
                         LogText(LogLines) = "複写　" & Src & "  コピーが作れません。"
@@ -246,14 +241,13 @@ Partial Public Class FormMain
                                 ' and skips the file.
                                 FileW.LastWriteTime = UpdateTime
                                 ReDim Preserve LogText(LogLines)
-                                LogText(LogLines) = "更新　" & Src & "  " & NowTime.ToString
+                                LogText(LogLines) = "更新　" & Src & "  " & NowTime
                                 LogLines += 1
                                 Counts += 1 : UpDateNo += 1
                             Catch
-                                Dim Tep As TextWriter = My.Computer.FileSystem.OpenTextFileWriter(ErrorLogFileName, True, System.Text.Encoding.Default)
-                                Dim stre As String = CurrNowTime & " " & PatternData(PatNo).PatternName & " 更新　" & Src & "  コピーが作れません。"
-                                Tep.WriteLine(stre)
-                                Tep.Close()
+                                Dim errWriter As TextWriter = My.Computer.FileSystem.OpenTextFileWriter(ErrorLogFileName, True, System.Text.Encoding.Default)
+                                errWriter.WriteLine(CurrNowTime & " " & PatternData(PatNo).PatternName & " 更新　" & Src & "  コピーが作れません。")
+                                errWriter.Close()
 
                                 ReDim Preserve LogText(LogLines)
                                 LogText(LogLines) = "更新　" & Src & "  コピーが作れません。"
@@ -266,7 +260,7 @@ Partial Public Class FormMain
                             SkipNo += 1
                             If LogAll Then
                                 ReDim Preserve LogText(LogLines)
-                                LogText(LogLines) = "スキップ　" & Src & "  " & NowTime.ToString
+                                LogText(LogLines) = "スキップ　" & Src & "  " & NowTime
                                 LogLines += 1
                                 ' Skips count towards Counts only when LogAll is set, so without
                                 ' it a run with only skips reports no updates.
@@ -293,14 +287,13 @@ Partial Public Class FormMain
                             Dim FileW As IO.FileInfo = My.Computer.FileSystem.GetFileInfo(Dest)
                             FileW.LastWriteTime = UpdateTime
                             ReDim Preserve LogText(LogLines)
-                            LogText(LogLines) = "複写　" & Src & "  " & NowTime.ToString
+                            LogText(LogLines) = "複写　" & Src & "  " & NowTime
                             LogLines += 1
                             Counts += 1 : CopyNo += 1
                         Catch
-                            Dim Tep As TextWriter = My.Computer.FileSystem.OpenTextFileWriter(ErrorLogFileName, True, System.Text.Encoding.Default)
-                            Dim stre As String = CurrNowTime & " " & PatternData(PatNo).PatternName & " 複写　" & Src & "  コピーが作れません。"
-                            Tep.WriteLine(stre)
-                            Tep.Close()
+                            Dim errWriter As TextWriter = My.Computer.FileSystem.OpenTextFileWriter(ErrorLogFileName, True, System.Text.Encoding.Default)
+                            errWriter.WriteLine(CurrNowTime & " " & PatternData(PatNo).PatternName & " 複写　" & Src & "  コピーが作れません。")
+                            errWriter.Close()
 
                             ReDim Preserve LogText(LogLines)
                             LogText(LogLines) = "複写　" & Src & "  コピーが作れません。"
@@ -426,20 +419,19 @@ BreaklLoop:
     End Sub
     '----------------------------------------------------------------------------------------
     Private Sub VScrollBar1_Scroll(ByVal sender As Object, ByVal e As System.Windows.Forms.ScrollEventArgs) Handles VScrollBar1.Scroll
-        Dim Ex As Integer = e.NewValue
-        DispTop = Ex
-        Dim ac As Graphics
-        ac = PictureBox1.CreateGraphics
-        ac.Clear(Color.White)
+        DispTop = e.NewValue
+        Dim g As Graphics
+        g = PictureBox1.CreateGraphics
+        g.Clear(Color.White)
         Dim Y_Spac As Integer = 0
         Dim X_Spac As Integer = 5
         ' Rows start at the scroll position and move down one font height each.
         For ii As Integer = DispTop To BackupNo - 1
 
-            ac.DrawString(PatternData(ii).PatternName, myFont, Brushes.Black, X_Spac, Y_Spac)
+            g.DrawString(PatternData(ii).PatternName, myFont, Brushes.Black, X_Spac, Y_Spac)
 
             Y_Spac += myFont.Height
         Next
-        ac.Dispose()
+        g.Dispose()
     End Sub
 End Class

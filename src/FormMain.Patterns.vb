@@ -131,8 +131,7 @@ Partial Public Class FormMain
                     MessageBox.Show(ex.Message, "パターンファイル読み込み", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End If
                 Dim writer As TextWriter = My.Computer.FileSystem.OpenTextFileWriter(ErrorLogFileName, True, System.Text.Encoding.Default)
-                Dim temp As String = "ReadPattern" & ex.Message
-                writer.WriteLine(temp)
+                writer.WriteLine("ReadPattern" & ex.Message)
                 writer.Close()
                 ' Any read error drops every row read so far. The list is treated as empty, not as
                 ' partly loaded.
@@ -159,8 +158,7 @@ Partial Public Class FormMain
             Catch ex As Exception
                 MessageBox.Show(ex.Message, "パターンファイル書込み", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Dim writer2 As TextWriter = My.Computer.FileSystem.OpenTextFileWriter(ErrorLogFileName, True, System.Text.Encoding.Default)
-                Dim temp As String = "WritePattern" & ex.Message & "パターンファイル書込み"
-                writer2.WriteLine(temp)
+                writer2.WriteLine("WritePattern" & ex.Message & "パターンファイル書込み")
                 writer2.Close()
             Finally
                 If Not writer Is Nothing Then writer.Close()
@@ -235,15 +233,12 @@ Partial Public Class FormMain
     End Sub
     Private Sub DeletePattern()
         If SelNo >= 0 Then
-            Dim temp(BackupNo) As PatternDataType
-            ' Arrays are reference types, so temp is the same array as PatternData. The in-place
-            ' shift still works because cnt never passes i.
-            temp = PatternData
+            ' The rows are shifted in place, which works because cnt never passes i.
             Dim cnt As Integer = 0
             Dim i As Integer
             For i = 0 To BackupNo - 1
                 If i <> SelNo Then
-                    PatternData(cnt) = temp(i)
+                    PatternData(cnt) = PatternData(i)
                     cnt += 1
                 End If
             Next
@@ -283,8 +278,7 @@ Partial Public Class FormMain
                 Loop While RetryCount < 2
                 If doit <> "" Then
                     Dim errwriter As TextWriter = My.Computer.FileSystem.OpenTextFileWriter(ErrorLogFileName, True, System.Text.Encoding.Default)
-                    Dim strTarget As String = StartTime & " " & PatternData(SelNo).PatternName & " by DoPattern " & doit
-                    errwriter.WriteLine(strTarget)
+                    errwriter.WriteLine(StartTime & " " & PatternData(SelNo).PatternName & " by DoPattern " & doit)
                     errwriter.Close()
                     ' After two failures the log window, the log files and the ignored-file list
                     ' are all skipped.
@@ -300,8 +294,7 @@ Partial Public Class FormMain
                 Loop While RetryCount < 2
                 If doit <> "" Then
                     Dim errwriter As TextWriter = My.Computer.FileSystem.OpenTextFileWriter(ErrorLogFileName, True, System.Text.Encoding.Default)
-                    Dim strTarget As String = StartTime & " " & PatternData(SelNo).PatternName & " by DoPattern " & doit
-                    errwriter.WriteLine(strTarget)
+                    errwriter.WriteLine(StartTime & " " & PatternData(SelNo).PatternName & " by DoPattern " & doit)
                     errwriter.Close()
                     Exit Sub
                 End If
@@ -332,8 +325,7 @@ Partial Public Class FormMain
                             MessageBox.Show(ex.Message, "ログファイル書込み", MessageBoxButtons.OK, MessageBoxIcon.Error)
                         End If
                         Dim errwriter As TextWriter = My.Computer.FileSystem.OpenTextFileWriter(ErrorLogFileName, True, System.Text.Encoding.Default)
-                        Dim strTarget As String = StartTime & " " & "DoPattern" & ex.Message & "ログファイル書込み"
-                        errwriter.WriteLine(strTarget)
+                        errwriter.WriteLine(StartTime & " " & "DoPattern" & ex.Message & "ログファイル書込み")
                         errwriter.Close()
                     Finally
                         If Not (lastWriter Is Nothing) Then lastWriter.Close()
@@ -356,8 +348,7 @@ Partial Public Class FormMain
                 Catch ex As Exception
                     MessageBox.Show(ex.Message, "オプションファイル書込み", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Dim errwriter As TextWriter = My.Computer.FileSystem.OpenTextFileWriter(ErrorLogFileName, True, System.Text.Encoding.Default)
-                    Dim strTarget As String = StartTime & " " & PatternData(SelNo).PatternName & " by DoPattern" & ex.Message & "オプションファイル書込み"
-                    errwriter.WriteLine(strTarget)
+                    errwriter.WriteLine(StartTime & " " & PatternData(SelNo).PatternName & " by DoPattern" & ex.Message & "オプションファイル書込み")
                     errwriter.Close()
                 Finally
                     If Not (writerIgnored Is Nothing) Then writerIgnored.Close()

@@ -332,7 +332,6 @@ Partial Public Class FormMain
 
         Dim SHour As String
         Dim SMin As String
-        Dim SSec As String
 
         Dim PNo As Integer
         Dim ResultString As String
@@ -345,7 +344,6 @@ Partial Public Class FormMain
         Dim myStreamWrite As System.IO.TextWriter
         Dim myStreamWrite2 As System.IO.TextWriter
         Dim myStreamErrWrite As System.IO.TextWriter
-        Dim EStringOut As String
 
         ' Disabled while patterns run, so a message box shown during copying cannot let another
         ' tick start. It is re-enabled at the end.
@@ -355,16 +353,11 @@ Partial Public Class FormMain
 
         SHour = Today.Hour.ToString
         SMin = Today.Minute.ToString
-        SSec = Today.Second.ToString
 
-        If Today.Second = 0 Then
-            ' Both branches wait until the next full minute: second 45 gives 15000 ms, and second
-            ' 0 gives 60000 ms. The count restarts when the timer is re-enabled at the end, so
-            ' time spent copying is added to the wait.
-            Timer1.Interval = (60 - Today.Second) * 1000
-        Else
-            Timer1.Interval = (60 - Today.Second) * 1000
-        End If
+        ' This waits until the next full minute: second 45 gives 15000 ms, and second 0 gives
+        ' 60000 ms. The count restarts when the timer is re-enabled at the end, so time spent
+        ' copying is added to the wait.
+        Timer1.Interval = (60 - Today.Second) * 1000
 
         ' Cleared before matching, so a pattern set for 0:00 can run in this same tick.
         If SHour = 0 And SMin = 0 Then
@@ -439,8 +432,7 @@ Partial Public Class FormMain
                         ' A failure is appended to the error log only after the retries, as one
                         ' line of the form "name by Timer1 message".
                         myStreamErrWrite = My.Computer.FileSystem.OpenTextFileWriter(ErrorLogFileName, True, System.Text.Encoding.Default)
-                        EStringOut = PatternData(PNo).PatternName & " by Timer1 " & ResultString
-                        myStreamErrWrite.WriteLine(EStringOut)
+                        myStreamErrWrite.WriteLine(PatternData(PNo).PatternName & " by Timer1 " & ResultString)
                         myStreamErrWrite.Close()
                     End If
                     ' Set even when the pattern still failed, so it is not tried again until
@@ -460,8 +452,7 @@ Partial Public Class FormMain
                     If ResultString <> "" Then
 
                         myStreamErrWrite = My.Computer.FileSystem.OpenTextFileWriter(ErrorLogFileName, True, System.Text.Encoding.Default)
-                        EStringOut = PatternData(PNo).PatternName & " by Timer1 " & ResultString
-                        myStreamErrWrite.WriteLine(EStringOut)
+                        myStreamErrWrite.WriteLine(PatternData(PNo).PatternName & " by Timer1 " & ResultString)
                         myStreamErrWrite.Close()
                     End If
                     PatternData(PNo).DoneFlag = True

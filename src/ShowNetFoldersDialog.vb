@@ -123,8 +123,8 @@ Public Class ShowNetFoldersDialog
         Dim line As Integer
         ' Row index is Y over row height plus the scroll offset; Y = 40 with 18 px rows gives row
         ' 2 below TopLine.
-        If Int(e.Y.ToString / ShowLineHeight) + TopLine < NetFolderCount Then
-            line = Int(e.Y.ToString / ShowLineHeight) + TopLine
+        If Int(e.Y / ShowLineHeight) + TopLine < NetFolderCount Then
+            line = Int(e.Y / ShowLineHeight) + TopLine
             ' Clicking the selected row again, or below the last row, clears the selection.
             If line <> SelLine Then
                 SelLine = line
