@@ -18,7 +18,6 @@ Partial Public Class FormMain
         Dim FileCnt As Integer
         Dim FileName As String
         Dim x As Integer
-        Dim y As Integer
         Dim fi As System.IO.FileInfo
         Dim e As Exception
         Dim dList As System.Collections.ObjectModel.ReadOnlyCollection(Of String)

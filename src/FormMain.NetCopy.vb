@@ -347,7 +347,6 @@ BreaklLoop:
         ' An empty listing result is taken as failure.
         If st <> "" Then
             Dim FAry() As FolderType = SetNetFolderList(ReqURL, st, False, layer)
-            Dim DirectoryCount As Integer = NetFolderCount
 
             ' Files go in before folders, so the caller meets a folder's files before any of its
             ' subfolders. Do not merge these two loops.
