@@ -383,9 +383,10 @@ BreaklLoop:
         Try
             ' The appended separator stops a sibling such as "D:\bak2\x" from counting as under
             ' "D:\bak". GetFullPath resolves ".." first, so a name that climbs out of the base is
-            ' rejected.
-            Dim basePath As String = Path.GetFullPath(BaseFolder).TrimEnd(Path.DirectorySeparatorChar, Path.AltDirectorySeparatorChar) & Path.DirectorySeparatorChar
-            Dim fullPath As String = Path.GetFullPath(FilePath)
+            ' rejected. GetFullPath may keep alternate separators (Mono keeps the backslashes of
+            ' "C:\bak"), so both paths are given the main separator before the comparison.
+            Dim basePath As String = Path.GetFullPath(BaseFolder).Replace(Path.AltDirectorySeparatorChar, Path.DirectorySeparatorChar).TrimEnd(Path.DirectorySeparatorChar) & Path.DirectorySeparatorChar
+            Dim fullPath As String = Path.GetFullPath(FilePath).Replace(Path.AltDirectorySeparatorChar, Path.DirectorySeparatorChar)
             Return fullPath.StartsWith(basePath, StringComparison.OrdinalIgnoreCase)
         Catch
             Return False

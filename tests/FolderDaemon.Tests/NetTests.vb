@@ -31,7 +31,7 @@ Public Class NetTests
                  Dim dir As String = NewWorkFolder()
                  Dim dst As String = Path.Combine(dir, "dst")
                  Directory.CreateDirectory(dst)
-                 Dim f As FormMain = StartWith(NetPattern("Net", dst), Ftp.HostIni())
+                 Dim f As FormMain = StartWith(NetPattern("Net", dst) & NetPattern("Drive", "C:\netbak"), Ftp.HostIni())
                  ' OK in the host dialog keeps the chosen host's password for the session
                  Answer(Fill(Of FTPSetupDialog)(Sub(d) Return, Function(d) d.OK_Button))
                  f.MenuSetupHost.PerformClick()
@@ -51,6 +51,11 @@ Public Class NetTests
                  f.ExecButton.PerformClick()
                  Assert.Equal("changed" & vbCrLf, File.ReadAllText(Path.Combine(dst, "a.txt")))
                  Assert.Contains(File.ReadAllLines(DataFile("LogData.txt")), Function(l) l.StartsWith("更新　" & Ftp.Address & "/pub/a.txt"))
+
+                 ' a target typed as C:\… lies under the start folder, as the data folder does
+                 ClickRow(f, 1)
+                 f.ExecButton.PerformClick()
+                 Assert.Equal("log" & vbCrLf, File.ReadAllText(Path.Combine(Environment.CurrentDirectory, "C:", "netbak", "sub", "c.log")))
                  CloseProgram()
 
                  ' a wrong password ends in the error log

@@ -81,7 +81,8 @@ Public Class RunTests
                  Dim stopper As New Timer With {.Interval = 20, .Enabled = True}
                  AddHandler stopper.Tick, Sub()
                                               Dim progress As DispForm = OpenForm(Of DispForm)()
-                                              If progress IsNot Nothing AndAlso progress.Visible Then
+                                              ' once the run has listed a file; a stop before that leaves it nothing to total
+                                              If progress IsNot Nothing AndAlso progress.Visible AndAlso progress.Label1.Text <> "" Then
                                                   stopper.Enabled = False
                                                   progress.StopButton.PerformClick()
                                               End If
